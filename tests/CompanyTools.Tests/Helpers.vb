@@ -1,0 +1,68 @@
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Shared by the tests: a clean working folder, handler calls, and message boxes that are
+''' answered and recorded.
+''' </summary>
+Module Helpers
+
+    Public Messages As New List(Of String)
+    Private WithEvents Answer As Timer
+
+    ''' <summary>
+    ''' Makes the output folder the program's own, empty of what the program writes, with the
+    ''' installation folder under Home (XDG_DATA_HOME). Returns the installation folder.
+    ''' </summary>
+    Public Function Fresh() As String
+        Environment.CurrentDirectory = Application.StartupPath
+        For Each Name In {"Data", "Settings", "Builds", "Out", "Build", "Home"}
+            If Directory.Exists(Name) Then Directory.Delete(Name, True)
+        Next
+        File.Delete("Saved_Settings.cfg")
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", Path.GetFullPath("Home"))
+        Messages.Clear()
+        If Answer IsNot Nothing Then Answer.Dispose()
+        Answer = New Timer With {.Interval = 50, .Enabled = True}
+        Return Path.GetFullPath("Home/PrileMex")
+    End Function
+
+    Private Sub Answer_Tick(sender As Object, e As EventArgs) Handles Answer.Tick
+        For Each Box In Application.OpenForms.Cast(Of Form).Where(Function(F) F.GetType().Name = "MessageBoxForm").ToList()
+            Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
+            Box.Close()
+        Next
+    End Sub
+
+    Public Function Open() As frm_Main
+        Dim Form As New frm_Main
+        Form.Show()
+        Return Form
+    End Function
+
+    ''' <summary>
+    ''' Calls a handler of the form as its control would.
+    ''' </summary>
+    Public Sub Run(Form As frm_Main, Handler As String, Optional Sender As Object = Nothing, Optional e As EventArgs = Nothing)
+        Try
+            GetType(frm_Main).GetMethod(Handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {Sender, If(e, EventArgs.Empty)})
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Drops FileName on Target through its DragDrop handler.
+    ''' </summary>
+    Public Sub Drop(Form As frm_Main, Target As Control, FileName As String)
+        Dim Data As New DataObject(DataFormats.FileDrop, New String() {FileName})
+        Run(Form, Target.Name + "_DragDrop", Target, New DragEventArgs(Data, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+    End Sub
+
+    Public Sub Write(FileName As String, Optional Text As String = "x")
+        Directory.CreateDirectory(Path.GetDirectoryName(FileName))
+        File.WriteAllText(FileName, Text)
+    End Sub
+
+End Module
