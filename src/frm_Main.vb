@@ -166,14 +166,14 @@ Public Class frm_Main
         Dim i As Integer
         For i = 0 To (GamePluginFiles.Count) - 1
             Dim BuildString As String
-            BuildString = Replace(GamePluginFiles(i).ToString(), "_GamePlugin.dll", "")
+            BuildString = Replace(GamePluginFiles(i).Name, "_GamePlugin.dll", "")
             TreeView_GamePlugins.Nodes.Add(BuildString).Checked = True
 
 
             If Directory.Exists(".\Data\PrileMex\GameManager\GameProfiles\Profiles\" + BuildString) Then
                 Dim GameProfiles_Info As New System.IO.DirectoryInfo(".\Data\PrileMex\GameManager\GameProfiles\Profiles\" + BuildString)
                 Dim GameProfilesFiles As System.IO.FileInfo()
-                GameProfilesFiles = GameProfiles_Info.GetFiles("*pro.", SearchOption.TopDirectoryOnly)
+                GameProfilesFiles = GameProfiles_Info.GetFiles("*.pro", SearchOption.TopDirectoryOnly)
                 Dim j As Integer
                 For j = 0 To (GameProfilesFiles.Count) - 1
                     Dim ProfileString As String
@@ -181,7 +181,7 @@ Public Class frm_Main
                     ' Turns a profile file name into its node text. For BuildString "Foo",
                     ' "Foo_Sport.pro" becomes "foo_sport.pro", then "sport.pro", then "sport", and
                     ' finally "Sport" after ProperCase. The profile named default gets no node.
-                    ProfileString = Replace(Replace(GameProfilesFiles(j).ToString().ToLower(), BuildString.ToLower() + "_", ""), ".pro", "")
+                    ProfileString = Replace(Replace(GameProfilesFiles(j).Name.ToLower(), BuildString.ToLower() + "_", ""), ".pro", "")
                     If Not ProfileString = "default" Then
                         ' Nodes(i) is valid because every game plugin file adds exactly one node,
                         ' in file order, with no skips.
@@ -288,7 +288,7 @@ Public Class frm_Main
         Dim i As Integer
         For i = 0 To (AxisAssignmentsPluginFiles.Count) - 1
             Dim BuildString As String
-            BuildString = Replace(AxisAssignmentsPluginFiles(i).ToString(), "_AxisAssignmentsPlugin.dll", "")
+            BuildString = Replace(AxisAssignmentsPluginFiles(i).Name, "_AxisAssignmentsPlugin.dll", "")
 
             ' The comparison is case-sensitive. Default_AxisAssignmentsPlugin.dll never gets a
             ' node, so RemoveUnchecked never deletes it from the build.
@@ -299,14 +299,14 @@ Public Class frm_Main
                 If Directory.Exists(".\Data\PrileMex\GameEngine\AxisAssignmentsPresets\" + BuildString + "_Presets") Then
                     Dim AxisAssignmentsPreset_Info As New System.IO.DirectoryInfo(".\Data\PrileMex\GameEngine\AxisAssignmentsPresets\" + BuildString + "_Presets")
                     Dim AxisAssignmentsPresetFiles As System.IO.FileInfo()
-                    AxisAssignmentsPresetFiles = AxisAssignmentsPreset_Info.GetFiles("*pre.", SearchOption.TopDirectoryOnly)
+                    AxisAssignmentsPresetFiles = AxisAssignmentsPreset_Info.GetFiles("*.pre", SearchOption.TopDirectoryOnly)
                     Dim j As Integer
                     For j = 0 To (AxisAssignmentsPresetFiles.Count) - 1
                         Dim ProfileString As String
 
                         ' Turns a preset file name into its node text. For BuildString "Foo",
                         ' "Race_Foo_AxisAssignments.pre" becomes "Race".
-                        ProfileString = Replace(AxisAssignmentsPresetFiles(j).ToString(), "_" + BuildString + "_AxisAssignments.pre", "")
+                        ProfileString = Replace(AxisAssignmentsPresetFiles(j).Name, "_" + BuildString + "_AxisAssignments.pre", "")
 
                         ' Nodes(i) cannot be used here because i counts the Default file, which
                         ' gets no node. The last added node is always the plugin just added.
@@ -398,21 +398,21 @@ Public Class frm_Main
         Dim i As Integer
         For i = 0 To (InterfacePluginFiles.Count) - 1
             Dim BuildString As String
-            BuildString = Replace(InterfacePluginFiles(i).ToString(), "_InterfacePlugin.dll", "")
+            BuildString = Replace(InterfacePluginFiles(i).Name, "_InterfacePlugin.dll", "")
             If Not BuildString = "Default" Then
                 TreeView_InterfacePlugins.Nodes.Add(BuildString).Checked = True
 
                 If Directory.Exists(".\Data\PrileMex\GameEngine\InterfacePresets\" + BuildString + "_Presets") Then
                     Dim InterfacePreset_Info As New System.IO.DirectoryInfo(".\Data\PrileMex\GameEngine\InterfacePresets\" + BuildString + "_Presets")
                     Dim InterfacePresetFiles As System.IO.FileInfo()
-                    InterfacePresetFiles = InterfacePreset_Info.GetFiles("*pre.", SearchOption.TopDirectoryOnly)
+                    InterfacePresetFiles = InterfacePreset_Info.GetFiles("*.pre", SearchOption.TopDirectoryOnly)
                     Dim j As Integer
                     For j = 0 To (InterfacePresetFiles.Count) - 1
                         Dim ProfileString As String
 
                         ' For BuildString "Foo", "Race_Foo_InterfaceAssignments.pre" becomes
                         ' "Race".
-                        ProfileString = Replace(InterfacePresetFiles(j).ToString(), "_" + BuildString + "_InterfaceAssignments.pre", "")
+                        ProfileString = Replace(InterfacePresetFiles(j).Name, "_" + BuildString + "_InterfaceAssignments.pre", "")
 
                         TreeView_InterfacePlugins.Nodes(TreeView_InterfacePlugins.Nodes.Count - 1).Nodes.Add(ProfileString).Checked = True
                     Next

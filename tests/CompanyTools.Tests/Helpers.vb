@@ -65,4 +65,34 @@ Module Helpers
         File.WriteAllText(FileName, Text)
     End Sub
 
+    ''' <summary>
+    ''' Writes a made-up PrileMex installation under Root: game plugins Foo and Bar, axis plugin
+    ''' Wheel and interface plugin Dash beside the Default ones, and the per-user files an import
+    ''' removes.
+    ''' </summary>
+    Public Sub MakeInstallation(Root As String)
+        For Each Name In {"GamePlugins/Foo_GamePlugin.dll", "GamePlugins/Foo_Offset.xml", "GamePlugins/Bar_GamePlugin.dll",
+                          "GameManager/GameBanners/Foo_Banner.jpg", "GameEngine/MaxMinProfiles/Foo_MaxMin.cfg",
+                          "GameManager/GameProfiles/Profiles/Foo/Foo_Sport.pro", "GameManager/GameProfiles/Profiles/Foo/Foo_WET.pro",
+                          "GameManager/GameProfiles/Profiles/Foo/Foo_default.pro", "GameManager/GameProfiles/Profiles/Bar/Bar_Slow.pro",
+                          "GameEngine/AxisAssignmentsPlugins/Default_AxisAssignmentsPlugin.dll", "GameEngine/AxisAssignmentsPlugins/Wheel_AxisAssignmentsPlugin.dll",
+                          "GameEngine/AxisAssignmentsPresets/Wheel_Presets/Race_Wheel_AxisAssignments.pre",
+                          "GameEngine/AxisAssignments1/Wheel/Foo_Wheel_AxisAssignments1.cfg", "GameEngine/AxisAssignments2/Wheel/Foo_Wheel_AxisAssignments2.cfg",
+                          "GameEngine/AxisAssignments1/Wheel/Bar_Wheel_AxisAssignments1.cfg",
+                          "GameEngine/InterfacePlugins/Default_InterfacePlugin.dll", "GameEngine/InterfacePlugins/Dash_InterfacePlugin.dll",
+                          "GameEngine/InterfacePresets/Dash_Presets/Night_Dash_InterfaceAssignments.pre", "GameEngine/Interface1/Dash.cfg",
+                          "Path.ini", "GameManager/GamePathSaves/Foo.cfg", "GameManager/UseVibe.cfg", "GameManager/UseDash.cfg",
+                          "GameManager/UseRemoteProfiling.cfg", "GameEngine/InterfaceTools/Tool.dll", "GameEngine/Config/Engine.cfg",
+                          "GameEngine/MaxMinSettings/Foo.cfg", "GameManager/GameProfiles/LastUsed/Foo_LastUsedPro.cfg"}
+            Write(Path.Combine(Root, Name))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The node texts, sorted, each with its children in brackets: "Bar[Slow] Foo[Sport Wet]".
+    ''' </summary>
+    Public Function Tree(View As TreeView) As String
+        Return String.Join(" ", View.Nodes.Cast(Of TreeNode).Select(Function(N) N.Text + "[" + String.Join(" ", N.Nodes.Cast(Of TreeNode).Select(Function(C) C.Text).OrderBy(Function(T) T)) + "]").OrderBy(Function(T) T))
+    End Function
+
 End Module
