@@ -9,6 +9,10 @@ Imports System.Reflection
 Module Helpers
 
     Public Messages As New List(Of String)
+    ''' <summary>An exe with a file version (this assembly, FileVersion 2.3.4.5).</summary>
+    Public ReadOnly Versioned As String = GetType(Helpers).Assembly.Location
+    ''' <summary>Runs, when set, while the next message box is open.</summary>
+    Public WhileOpen As Action
     Private WithEvents Answer As Timer
 
     ''' <summary>
@@ -31,6 +35,8 @@ Module Helpers
     Private Sub Answer_Tick(sender As Object, e As EventArgs) Handles Answer.Tick
         For Each Box In Application.OpenForms.Cast(Of Form).Where(Function(F) F.GetType().Name = "MessageBoxForm").ToList()
             Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
+            If WhileOpen IsNot Nothing Then WhileOpen()
+            WhileOpen = Nothing
             Box.Close()
         Next
     End Sub
@@ -48,7 +54,7 @@ Module Helpers
         Try
             GetType(frm_Main).GetMethod(Handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Form, {Sender, If(e, EventArgs.Empty)})
         Catch ex As TargetInvocationException
-            Throw ex.InnerException
+            Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(ex.InnerException).Throw()
         End Try
     End Sub
 
