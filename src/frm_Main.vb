@@ -39,10 +39,10 @@ Public Class frm_Main
 
         ' Image.FromFile holds each file open for as long as the image lives. The double-click
         ' handlers dispose the image before deleting the file.
-        If File.Exists(".\Data\Splash_Installer.jpg") Then pic_Splash_Installer.BackgroundImage = Image.FromFile(".\Data\Splash_Installer.jpg")
-        If File.Exists(".\Data\Info_Installer.jpg") Then pic_Info_Installer.BackgroundImage = Image.FromFile(".\Data\Info_Installer.jpg")
-        If File.Exists(".\Data\Splash_PrileMex.jpg") Then pic_Splash_PrileMex.BackgroundImage = Image.FromFile(".\Data\Splash_PrileMex.jpg")
-        If File.Exists(".\Data\GameEngine_PrileMex.jpg") Then pic_GameEngine_PrileMex.BackgroundImage = Image.FromFile(".\Data\GameEngine_PrileMex.jpg")
+        If File.Exists(".\Data\Splash_Installer.jpg") Then pic_Splash_Installer.BackgroundImage = Image.FromFile(Path.Combine("Data", "Splash_Installer.jpg"))
+        If File.Exists(".\Data\Info_Installer.jpg") Then pic_Info_Installer.BackgroundImage = Image.FromFile(Path.Combine("Data", "Info_Installer.jpg"))
+        If File.Exists(".\Data\Splash_PrileMex.jpg") Then pic_Splash_PrileMex.BackgroundImage = Image.FromFile(Path.Combine("Data", "Splash_PrileMex.jpg"))
+        If File.Exists(".\Data\GameEngine_PrileMex.jpg") Then pic_GameEngine_PrileMex.BackgroundImage = Image.FromFile(Path.Combine("Data", "GameEngine_PrileMex.jpg"))
 
         If File.Exists(".\Saved_Settings.cfg") = True Then
             Dim SR1 As StreamReader = New StreamReader(".\Saved_Settings.cfg")
@@ -1071,7 +1071,7 @@ Public Class frm_Main
                     PicBox.BackgroundImage = Image.FromFile(files(0))
                     ' Saved under a fixed name in Data, so Load shows it again on the next start
                     ' and the build carries it through the Data copy.
-                    PicBox.BackgroundImage.Save(".\Data\Splash_Installer.jpg")
+                    PicBox.BackgroundImage.Save(Path.Combine("Data", "Splash_Installer.jpg"))
                 Else
                     MessageBox.Show("Only '.jpg' files are supported at this time.", "Unsupported File Type", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
@@ -1095,7 +1095,7 @@ Public Class frm_Main
             Try
                 If files(0).ToLower.ToString.EndsWith(".jpg") Then
                     PicBox.BackgroundImage = Image.FromFile(files(0))
-                    PicBox.BackgroundImage.Save(".\Data\Info_Installer.jpg")
+                    PicBox.BackgroundImage.Save(Path.Combine("Data", "Info_Installer.jpg"))
                 Else
                     MessageBox.Show("Only '.jpg' files are supported at this time.", "Unsupported File Type", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
@@ -1117,7 +1117,7 @@ Public Class frm_Main
             Try
                 If files(0).ToLower.ToString.EndsWith(".jpg") Then
                     PicBox.BackgroundImage = Image.FromFile(files(0))
-                    PicBox.BackgroundImage.Save(".\Data\Splash_PrileMex.jpg")
+                    PicBox.BackgroundImage.Save(Path.Combine("Data", "Splash_PrileMex.jpg"))
                 Else
                     MessageBox.Show("Only '.jpg' files are supported at this time.", "Unsupported File Type", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
@@ -1139,7 +1139,7 @@ Public Class frm_Main
             Try
                 If files(0).ToLower.ToString.EndsWith(".jpg") Then
                     PicBox.BackgroundImage = Image.FromFile(files(0))
-                    PicBox.BackgroundImage.Save(".\Data\GameEngine_PrileMex.jpg")
+                    PicBox.BackgroundImage.Save(Path.Combine("Data", "GameEngine_PrileMex.jpg"))
                 Else
                     MessageBox.Show("Only '.jpg' files are supported at this time.", "Unsupported File Type", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If

@@ -50,6 +50,15 @@ Public Class BuildTests
     End Sub
 
     <Fact>
+    Public Sub OpenBuildsFolder_AsksForTheBuildsFolder()
+        Fresh()
+        Dim Form = Open()
+        ' Mono cannot open a folder: its Win32Exception shows that the handler asked for one.
+        Assert.Throws(Of Win32Exception)(Sub() Run(Form, "btn_OpenBuilds_Click"))
+        Form.Close()
+    End Sub
+
+    <Fact>
     Public Sub BuildCustomInstaller_NeedsPrileMexExeAndConfiguration()
         Fresh()
         Dim Form = Open()
