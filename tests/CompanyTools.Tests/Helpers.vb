@@ -16,8 +16,9 @@ Module Helpers
     Private WithEvents Answer As Timer
 
     ''' <summary>
-    ''' Makes the output folder the program's own, empty of what the program writes, with the
-    ''' installation folder under Home (XDG_DATA_HOME). Returns the installation folder.
+    ''' Works in the program's folder, Application.StartupPath (under dotnet test, the test host's),
+    ''' emptied of what the program writes, with the installation folder under Home
+    ''' (XDG_DATA_HOME). Returns the installation folder.
     ''' </summary>
     Public Function Fresh() As String
         Environment.CurrentDirectory = Application.StartupPath
