@@ -9,10 +9,6 @@ Public Class BuildTests
         End Using
     End Function
 
-    Private Shared Function Node(Nodes As TreeNodeCollection, Text As String) As TreeNode
-        Return Nodes.Cast(Of TreeNode).Single(Function(N) N.Text = Text)
-    End Function
-
     <Fact>
     Public Sub BuildCustomPlugin_OneCheckedPlugin_ZipsItsFilesFlat_WithTheNextFreeNumber()
         Fresh()

@@ -95,6 +95,11 @@ Module Helpers
         Next
     End Sub
 
+    ''' <summary>The one node of Nodes with this text.</summary>
+    Public Function Node(Nodes As TreeNodeCollection, Text As String) As TreeNode
+        Return Nodes.Cast(Of TreeNode).Single(Function(N) N.Text = Text)
+    End Function
+
     ''' <summary>
     ''' The node texts, sorted, each with its children in brackets: "Bar[Slow] Foo[Sport Wet]".
     ''' </summary>

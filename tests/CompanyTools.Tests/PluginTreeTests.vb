@@ -28,19 +28,19 @@ Public Class PluginTreeTests
         Fresh()
         MakeInstallation("Data/PrileMex")
         Dim Form = Open()
-        Dim Foo = Form.TreeView_GamePlugins.Nodes.Cast(Of TreeNode).Single(Function(N) N.Text = "Foo")
+        Dim Foo = Node(Form.TreeView_GamePlugins.Nodes, "Foo")
         Foo.Checked = False
-        Foo.Nodes.Cast(Of TreeNode).Single(Function(N) N.Text = "Sport").Checked = False
+        Node(Foo.Nodes, "Sport").Checked = False
         Form.TreeViewAxisAssignmentsPlugins.Nodes(0).Nodes(0).Checked = False
         Form.TreeView_InterfacePlugins.Nodes(0).Checked = False
         Form.Close()
         Write("Data/PrileMex/GameManager/GameProfiles/Profiles/Foo/Foo_New.pro")
 
         Form = Open()
-        Foo = Form.TreeView_GamePlugins.Nodes.Cast(Of TreeNode).Single(Function(N) N.Text = "Foo")
+        Foo = Node(Form.TreeView_GamePlugins.Nodes, "Foo")
         Assert.False(Foo.Checked)
         Assert.Equal("New:False Sport:False Wet:True", String.Join(" ", Foo.Nodes.Cast(Of TreeNode).Select(Function(N) N.Text + ":" + N.Checked.ToString()).OrderBy(Function(T) T)))
-        Assert.True(Form.TreeView_GamePlugins.Nodes.Cast(Of TreeNode).Single(Function(N) N.Text = "Bar").Checked)
+        Assert.True(Node(Form.TreeView_GamePlugins.Nodes, "Bar").Checked)
         Assert.True(Form.TreeViewAxisAssignmentsPlugins.Nodes(0).Checked)
         Assert.False(Form.TreeViewAxisAssignmentsPlugins.Nodes(0).Nodes(0).Checked)
         Assert.False(Form.TreeView_InterfacePlugins.Nodes(0).Checked)
