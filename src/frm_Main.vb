@@ -742,11 +742,13 @@ Public Class frm_Main
                 InnerString = TreeView_GamePlugins.Nodes(i).Nodes(j).Text
                 If TreeView_GamePlugins.Nodes(i).Nodes(j).Checked = False Then
                     Try
-                        ' The profile path is rebuilt from the proper-cased node text. This relies
-                        ' on Windows file names being case-insensitive. Each profile is judged by
-                        ' its own check, so unchecking the plugin alone leaves its profiles in
-                        ' place.
-                        If File.Exists(".\Out\PrileMex\GameManager\GameProfiles\Profiles\" + OuterString + "\" + OuterString + "_" + InnerString + ".pro") Then File.Delete(".\Out\PrileMex\GameManager\GameProfiles\Profiles\" + OuterString + "\" + OuterString + "_" + InnerString + ".pro")
+                        ' The profile name is rebuilt from the proper-cased node text, so its own
+                        ' file is found among the folder's .pro files without regard to case. Each
+                        ' profile is judged by its own check, so unchecking the plugin alone leaves
+                        ' its profiles in place.
+                        For Each ProFile In Directory.GetFiles(".\Out\PrileMex\GameManager\GameProfiles\Profiles\" + OuterString + "\", "*.pro")
+                            If String.Equals(Path.GetFileName(ProFile), OuterString + "_" + InnerString + ".pro", StringComparison.OrdinalIgnoreCase) Then File.Delete(ProFile)
+                        Next
                     Catch ex As Exception
                         'Dont Handle Exception
                     End Try

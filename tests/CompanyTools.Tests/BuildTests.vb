@@ -74,7 +74,7 @@ Public Class BuildTests
         File.Copy(Versioned, "Data/PrileMex.exe")
         Dim Form = Open()
         Node(Form.TreeView_GamePlugins.Nodes, "Bar").Checked = False
-        Node(Node(Form.TreeView_GamePlugins.Nodes, "Foo").Nodes, "Sport").Checked = False
+        Node(Node(Form.TreeView_GamePlugins.Nodes, "Foo").Nodes, "Wet").Checked = False
         Node(Form.TreeViewAxisAssignmentsPlugins.Nodes, "Wheel").Nodes(0).Checked = False
         Node(Form.TreeView_InterfacePlugins.Nodes, "Dash").Checked = False
         Form.chk_PrileMexLauncher.Checked = True
@@ -90,11 +90,11 @@ Public Class BuildTests
         Assert.Contains("msbuild """ + Application.StartupPath + "\Build\Simulator_Setup.sln"" /t:Rebuild /p:Configuration=Release /p:Platform=""Any CPU""" + Environment.NewLine, Compile)
         Assert.Equal(1, Compile.Split({"msbuild"}, StringSplitOptions.None).Length - 1)
         For Each Name In {"Install.exe", "PrileMex Launcher.exe", "PrileMex_Launcher/SavedSettings.cfg", "PrileMex.exe", "PrileMex/GamePlugins/Foo_GamePlugin.dll",
-                          "PrileMex/GameManager/GameProfiles/Profiles/Foo/Foo_WET.pro", "PrileMex/GameManager/GameProfiles/Profiles/Bar/Bar_Slow.pro",
+                          "PrileMex/GameManager/GameProfiles/Profiles/Foo/Foo_Sport.pro", "PrileMex/GameManager/GameProfiles/Profiles/Bar/Bar_Slow.pro",
                           "PrileMex/GameEngine/AxisAssignmentsPlugins/Wheel_AxisAssignmentsPlugin.dll", "PrileMex/GameEngine/InterfacePlugins/Default_InterfacePlugin.dll"}
             Assert.Contains(" " + Name + " ", " " + Backup + " ")
         Next
-        For Each Name In {"PrileMex/GamePlugins/Bar_GamePlugin.dll", "Foo_Sport.pro", "Race_Wheel", "Dash_Interface", "Dash_Presets", "AxisAssignments1/", "AxisAssignments2/", "Interface1/"}
+        For Each Name In {"PrileMex/GamePlugins/Bar_GamePlugin.dll", "Foo_WET.pro", "Race_Wheel", "Dash_Interface", "Dash_Presets", "AxisAssignments1/", "AxisAssignments2/", "Interface1/"}
             Assert.DoesNotContain(Name, Backup)
         Next
 
