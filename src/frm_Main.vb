@@ -38,7 +38,7 @@ Public Class frm_Main
         pic_GameEngine_PrileMex.AllowDrop = True
 
         ' Image.FromFile holds each file open for as long as the image lives. The double-click
-        ' handlers dispose the image before deleting the file.
+        ' and drop handlers dispose the image before deleting or replacing the file.
         If File.Exists(".\Data\Splash_Installer.jpg") Then pic_Splash_Installer.BackgroundImage = Image.FromFile(Path.Combine("Data", "Splash_Installer.jpg"))
         If File.Exists(".\Data\Info_Installer.jpg") Then pic_Info_Installer.BackgroundImage = Image.FromFile(Path.Combine("Data", "Info_Installer.jpg"))
         If File.Exists(".\Data\Splash_PrileMex.jpg") Then pic_Splash_PrileMex.BackgroundImage = Image.FromFile(Path.Combine("Data", "Splash_PrileMex.jpg"))
@@ -1070,7 +1070,10 @@ Public Class frm_Main
             Try
                 ' Only the first dropped file is used. ToLower makes ".JPG" acceptable too.
                 If files(0).ToLower.ToString.EndsWith(".jpg") Then
+                    ' The image it replaces may hold the Data file open, so it is disposed before the Save.
+                    Dim OldImage As Image = PicBox.BackgroundImage
                     PicBox.BackgroundImage = Image.FromFile(files(0))
+                    If OldImage IsNot Nothing Then OldImage.Dispose()
                     ' Saved under a fixed name in Data, so Load shows it again on the next start
                     ' and the build carries it through the Data copy.
                     PicBox.BackgroundImage.Save(Path.Combine("Data", "Splash_Installer.jpg"))
@@ -1096,7 +1099,9 @@ Public Class frm_Main
         If files.Length <> 0 Then
             Try
                 If files(0).ToLower.ToString.EndsWith(".jpg") Then
+                    Dim OldImage As Image = PicBox.BackgroundImage
                     PicBox.BackgroundImage = Image.FromFile(files(0))
+                    If OldImage IsNot Nothing Then OldImage.Dispose()
                     PicBox.BackgroundImage.Save(Path.Combine("Data", "Info_Installer.jpg"))
                 Else
                     MessageBox.Show("Only '.jpg' files are supported at this time.", "Unsupported File Type", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1118,7 +1123,9 @@ Public Class frm_Main
         If files.Length <> 0 Then
             Try
                 If files(0).ToLower.ToString.EndsWith(".jpg") Then
+                    Dim OldImage As Image = PicBox.BackgroundImage
                     PicBox.BackgroundImage = Image.FromFile(files(0))
+                    If OldImage IsNot Nothing Then OldImage.Dispose()
                     PicBox.BackgroundImage.Save(Path.Combine("Data", "Splash_PrileMex.jpg"))
                 Else
                     MessageBox.Show("Only '.jpg' files are supported at this time.", "Unsupported File Type", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1140,7 +1147,9 @@ Public Class frm_Main
         If files.Length <> 0 Then
             Try
                 If files(0).ToLower.ToString.EndsWith(".jpg") Then
+                    Dim OldImage As Image = PicBox.BackgroundImage
                     PicBox.BackgroundImage = Image.FromFile(files(0))
+                    If OldImage IsNot Nothing Then OldImage.Dispose()
                     PicBox.BackgroundImage.Save(Path.Combine("Data", "GameEngine_PrileMex.jpg"))
                 Else
                     MessageBox.Show("Only '.jpg' files are supported at this time.", "Unsupported File Type", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -1340,7 +1349,9 @@ Public Class frm_Main
 
     Public Function GetFileVersionInfo() As String
         If File.Exists(".\Data\PrileMex.exe") Then
-            Return System.Version.Parse(FileVersionInfo.GetVersionInfo(".\Data\PrileMex.exe").FileVersion).ToString()
+            Dim FileVersion As System.Version = Nothing
+            ' An exe without a numeric file version shows as Unknown.
+            If System.Version.TryParse(FileVersionInfo.GetVersionInfo(".\Data\PrileMex.exe").FileVersion, FileVersion) Then Return FileVersion.ToString() Else Return "Unknown"
         Else
             Return "PrileMex.exe Not Found?"
         End If

@@ -38,9 +38,16 @@ Public Class OptionTests
         Assert.Equal({"Only '.jpg' files are supported at this time."}, Messages)
         Form.Close()
 
+        Using Image As New Bitmap(16, 16)
+            Image.Save(Picture, Imaging.ImageFormat.Jpeg)
+        End Using
         Form = Open()
         For Each Box In {Form.pic_Splash_Installer, Form.pic_Info_Installer, Form.pic_Splash_PrileMex, Form.pic_GameEngine_PrileMex}
-            Assert.NotNull(Box.BackgroundImage)
+            ' A new drop replaces the picture loaded at startup and releases it.
+            Dim Loaded = Box.BackgroundImage
+            Drop(Form, Box, Picture)
+            Assert.Throws(Of ArgumentException)(Function() Loaded.Width)
+            Assert.Equal(16, Box.BackgroundImage.Width)
             Run(Form, Box.Name + "_DoubleClick", Box)
             Assert.Null(Box.BackgroundImage)
             Assert.False(File.Exists("Data/" + Box.Name.Substring(4) + ".jpg"), Box.Name)
@@ -73,7 +80,9 @@ Public Class OptionTests
         Dim Program = Path.Combine(Fresh(), "PrileMex_Setup.exe")
         Directory.CreateDirectory(Path.GetDirectoryName(Program))
         File.Copy(Versioned, Program)
+        Write("Data/PrileMex.exe")
         Dim Form = Open()
+        Assert.Equal(" Current Prilemex Version: vUnknown", Form.lbl_PrileMexVer.Text)
         Drop(Form, Form.lbl_PrileMexVer, Versioned)
         Assert.Equal({"Please select an unzipped PrileMex.exe file."}, Messages)
         Drop(Form, Form.lbl_PrileMexVer, Program)
