@@ -1069,7 +1069,7 @@ Public Class frm_Main
         If files.Length <> 0 Then
             Try
                 ' Only the first dropped file is used. ToLower makes ".JPG" acceptable too.
-                If files(0).ToLower.ToString.EndsWith(".jpg") Then
+                If files(0).ToLower.EndsWith(".jpg") Then
                     ' The image it replaces may hold the Data file open, so it is disposed before the Save.
                     Dim OldImage As Image = PicBox.BackgroundImage
                     PicBox.BackgroundImage = Image.FromFile(files(0))
@@ -1098,7 +1098,7 @@ Public Class frm_Main
 
         If files.Length <> 0 Then
             Try
-                If files(0).ToLower.ToString.EndsWith(".jpg") Then
+                If files(0).ToLower.EndsWith(".jpg") Then
                     Dim OldImage As Image = PicBox.BackgroundImage
                     PicBox.BackgroundImage = Image.FromFile(files(0))
                     If OldImage IsNot Nothing Then OldImage.Dispose()
@@ -1122,7 +1122,7 @@ Public Class frm_Main
 
         If files.Length <> 0 Then
             Try
-                If files(0).ToLower.ToString.EndsWith(".jpg") Then
+                If files(0).ToLower.EndsWith(".jpg") Then
                     Dim OldImage As Image = PicBox.BackgroundImage
                     PicBox.BackgroundImage = Image.FromFile(files(0))
                     If OldImage IsNot Nothing Then OldImage.Dispose()
@@ -1146,7 +1146,7 @@ Public Class frm_Main
 
         If files.Length <> 0 Then
             Try
-                If files(0).ToLower.ToString.EndsWith(".jpg") Then
+                If files(0).ToLower.EndsWith(".jpg") Then
                     Dim OldImage As Image = PicBox.BackgroundImage
                     PicBox.BackgroundImage = Image.FromFile(files(0))
                     If OldImage IsNot Nothing Then OldImage.Dispose()
@@ -1259,7 +1259,7 @@ Public Class frm_Main
 
         If files.Length <> 0 Then
             Try
-                If files(0).ToLower.ToString.EndsWith(".exe") Then
+                If files(0).ToLower.EndsWith(".exe") Then
                     ' The exe is stored under a fixed name. Its original name survives only in the
                     ' label text, which is persisted through Saved_Settings.
                     File.Copy(files(0), ".\Data\AfterInstall.exe", True)
@@ -1291,7 +1291,7 @@ Public Class frm_Main
 
         If files.Length <> 0 Then
             Try
-                If files(0).ToLower.ToString.EndsWith(".exe") Then
+                If files(0).ToLower.EndsWith(".exe") Then
                     File.Copy(files(0), ".\Data\BeforeInstall.exe", True)
                     lbl_BeforeInstall.Text = " Driver Install: " + Path.GetFileName(files(0))
                 Else
@@ -1320,7 +1320,7 @@ Public Class frm_Main
         If files.Length <> 0 Then
             Try
                 ' The name must end in .exe and contain "prilemex", both case-insensitive.
-                If files(0).ToLower.ToString.EndsWith(".exe") And files(0).ToLower.ToString.Contains("prilemex") Then
+                If files(0).ToLower.EndsWith(".exe") And files(0).ToLower.Contains("prilemex") Then
                     File.Copy(files(0), ".\Data\PrileMex.exe", True)
                     lbl_PrileMexVer.Text = " Current Prilemex Version: v" + GetFileVersionInfo()
 
