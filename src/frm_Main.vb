@@ -624,12 +624,7 @@ Public Class frm_Main
 
         File.WriteAllBytes(".\Build\Simulator_Setup.zip", My.Resources.Simulator_Setup)
 
-        Dim str1 As String
-        Dim str2 As String
-        str1 = Application.StartupPath + "\Build\Simulator_Setup.zip"
-        str2 = Application.StartupPath + "\Build\"
-
-        UnZip(str1, str2)
+        UnZip(Application.StartupPath + "\Build\Simulator_Setup.zip", Application.StartupPath + "\Build\")
 
         ' The archive is removed after extraction so it is not left among the project files.
         If File.Exists(Application.StartupPath + "\Build\Simulator_Setup.zip") Then File.Delete(Application.StartupPath + "\Build\Simulator_Setup.zip")
@@ -638,17 +633,11 @@ Public Class frm_Main
         ' 34) keep a StartupPath with spaces, and "Any CPU", as single arguments.
         MyFileEditor(".\Build\Compile.bat", "msbuild", "msbuild " + Chr(34) + Application.StartupPath + "\Build\Simulator_Setup.sln" + Chr(34) + " /t:Rebuild /p:Configuration=Release /p:Platform=" + Chr(34) + "Any CPU" + Chr(34))
 
-        Dim str3 As String
-        Dim str4 As String
-
         ' Backup.zip must be written before Compile.bat runs, so the packed Out folder goes into
         ' the compiled setup.
         If File.Exists(".\Build\Simulator_Setup\Resources\Backup.zip") Then File.Delete(".\Build\Simulator_Setup\Resources\Backup.zip")
 
-        str3 = Application.StartupPath + "\Build\Simulator_Setup\Resources\Backup.zip"
-        str4 = Application.StartupPath + "\Out\"
-
-        Zip(str3, str4)
+        Zip(Application.StartupPath + "\Build\Simulator_Setup\Resources\Backup.zip", Application.StartupPath + "\Out\")
 
         ' Blocks until the batch exits. If it cannot start or is missing, Start_Wait closes the
         ' form, and FormClosing still saves settings.
@@ -1014,13 +1003,7 @@ Public Class frm_Main
 
                     GamePackName += (Suffix.ToString() + "_GamePlugin.zip")
 
-                    Dim str1 As String
-                    Dim str2 As String
-
-                    str1 = Application.StartupPath + "\Builds\" + GamePackName
-                    str2 = Application.StartupPath + "\Out\"
-
-                    Zip(str1, str2)
+                    Zip(Application.StartupPath + "\Builds\" + GamePackName, Application.StartupPath + "\Out\")
 
                     If Directory.Exists(".\Out\") Then ForceDeleteDirectory(".\Out\")
                     Directory.CreateDirectory(".\Out\")
@@ -1037,13 +1020,7 @@ Public Class frm_Main
 
             GamePackName += (Suffix.ToString() + ".zip")
 
-            Dim str1 As String
-            Dim str2 As String
-
-            str1 = Application.StartupPath + "\Builds\" + GamePackName
-            str2 = Application.StartupPath + "\Out\"
-
-            Zip(str1, str2)
+            Zip(Application.StartupPath + "\Builds\" + GamePackName, Application.StartupPath + "\Out\")
         End If
 
         If Directory.Exists(".\Out\") Then ForceDeleteDirectory(".\Out\")
