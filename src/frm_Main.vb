@@ -543,7 +543,7 @@ Public Class frm_Main
 
         If Not File.Exists(".\Data\PrileMex.exe") Then
             MessageBox.Show("No PrileMex installation found for this build." _
-                            + Chr(13) + Chr(10) _
+                            + vbCrLf _
                             + "Please Download and include a PrileMex.exe for this build.", "PrileMex installation Not Found", MessageBoxButtons.OK, MessageBoxIcon.Information)
             ' Each early exit restores the cursor set above.
             Me.Cursor = Cursors.Default
@@ -553,7 +553,7 @@ Public Class frm_Main
 
         If Not Directory.Exists(".\Data\PrileMex\") Then
             MessageBox.Show("No PrileMex Configuration Files found for this build." _
-                            + Chr(13) + Chr(10) _
+                            + vbCrLf _
                             + "Please Import Configuration Files for this build.", "PrileMex Configuration Files Not Found", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Cursor = Cursors.Default
             Exit Sub
@@ -629,9 +629,9 @@ Public Class frm_Main
         ' The archive is removed after extraction so it is not left among the project files.
         If File.Exists(Application.StartupPath + "\Build\Simulator_Setup.zip") Then File.Delete(Application.StartupPath + "\Build\Simulator_Setup.zip")
 
-        ' Points the first msbuild line of Compile.bat at the extracted solution. The quotes (Chr
-        ' 34) keep a StartupPath with spaces, and "Any CPU", as single arguments.
-        MyFileEditor(".\Build\Compile.bat", "msbuild", "msbuild " + Chr(34) + Application.StartupPath + "\Build\Simulator_Setup.sln" + Chr(34) + " /t:Rebuild /p:Configuration=Release /p:Platform=" + Chr(34) + "Any CPU" + Chr(34))
+        ' Points the first msbuild line of Compile.bat at the extracted solution. The quotes keep a
+        ' StartupPath with spaces, and "Any CPU", as single arguments.
+        MyFileEditor(".\Build\Compile.bat", "msbuild", "msbuild " + ControlChars.Quote + Application.StartupPath + "\Build\Simulator_Setup.sln" + ControlChars.Quote + " /t:Rebuild /p:Configuration=Release /p:Platform=" + ControlChars.Quote + "Any CPU" + ControlChars.Quote)
 
         ' Backup.zip must be written before Compile.bat runs, so the packed Out folder goes into
         ' the compiled setup.
