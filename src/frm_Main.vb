@@ -862,13 +862,13 @@ Public Class frm_Main
             Catch
                 ' Strips the folder part for the message. "...\Build\Compile.bat" becomes
                 ' "Compile.bat".
-                Dim RemoveExe As Integer = ProcessPath.LastIndexOf("\"c) + 1
-                MessageBox.Show(ProcessPath.Substring(RemoveExe, ProcessPath.Length - RemoveExe) + " could not be started?", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Dim NameStart As Integer = ProcessPath.LastIndexOf("\"c) + 1
+                MessageBox.Show(ProcessPath.Substring(NameStart, ProcessPath.Length - NameStart) + " could not be started?", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Close()
             End Try
         Else
-            Dim RemoveExe As Integer = ProcessPath.LastIndexOf("\"c) + 1
-            MessageBox.Show(ProcessPath.Substring(RemoveExe, ProcessPath.Length - RemoveExe) + " could not be found?", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Dim NameStart As Integer = ProcessPath.LastIndexOf("\"c) + 1
+            MessageBox.Show(ProcessPath.Substring(NameStart, ProcessPath.Length - NameStart) + " could not be found?", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         End If
     End Sub
